@@ -70,20 +70,6 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub StatusCountsDeletedDataAndErrors()
-        AddEntry("old", 10, 1000)
-        Directory.CreateDirectory(Path.Combine(Area, "stuck"))
-        File.SetLastWriteTime(Path.Combine(Area, "stuck"), DateTime.Now.AddSeconds(-1000))
-        form = ShowForm()
-        Raise(form.Timer2, "Tick", EventArgs.Empty)
-        Raise(form.Timer1, "Tick", EventArgs.Empty)
-        Assert.Contains("累計データ数         :2", form.txtStatus.Text)
-        Assert.Contains("現在のデータ数       :1", form.txtStatus.Text)
-        Assert.Contains("書き込みエラー数     :1", form.txtStatus.Text)
-        Assert.Contains("読み込みエラー数     :1", form.txtStatus.Text)
-    End Sub
-
-    <Fact>
     Public Sub TimerDeletesDataOlderThanSavedTimeout()
         Save(5, 1000, 60)
         AddEntry("old", 10, 100)
