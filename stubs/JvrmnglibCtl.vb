@@ -27,7 +27,6 @@ Namespace JVRMNGLIBLib
             m_seen.Clear()
             Try
                 Directory.CreateDirectory(m_area)
-                Entries()
                 Return 0
             Catch ex As IOException
                 Return -6
