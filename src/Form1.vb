@@ -200,9 +200,10 @@ Err_m_subShowStatus:
     Private Sub txtDefTimeout_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtDefTimeout.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
-        ' The text is passed in parentheses, so the helper gets a copy and cannot change the box.
+        ' The text less its selection, which the key replaces, is passed as a copy, so the helper
+        ' cannot change the box.
         ' The limits 5, 5 and 4 fit the longest allowed values: 86400, 10000 and 1000.
-        Call g_subComTextKeyPressNum((txtDefTimeout.Text), 5, KeyAscii)
+        Call g_subComTextKeyPressNum(txtDefTimeout.Text.Remove(txtDefTimeout.SelectionStart, txtDefTimeout.SelectionLength), 5, KeyAscii)
 
         eventArgs.KeyChar = Chr(KeyAscii)
         ' A KeyAscii of 0 from the helper means the key is rejected, and Handled keeps it out of
@@ -219,7 +220,7 @@ Err_m_subShowStatus:
     Private Sub txtMaxRdfNum_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMaxRdfNum.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
-        Call g_subComTextKeyPressNum((txtMaxRdfNum.Text), 5, KeyAscii)
+        Call g_subComTextKeyPressNum(txtMaxRdfNum.Text.Remove(txtMaxRdfNum.SelectionStart, txtMaxRdfNum.SelectionLength), 5, KeyAscii)
 
         eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
@@ -234,7 +235,7 @@ Err_m_subShowStatus:
     Private Sub txtMemSize_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMemSize.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
-        Call g_subComTextKeyPressNum((txtMemSize.Text), 4, KeyAscii)
+        Call g_subComTextKeyPressNum(txtMemSize.Text.Remove(txtMemSize.SelectionStart, txtMemSize.SelectionLength), 4, KeyAscii)
 
         eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then

@@ -84,7 +84,7 @@ Module Module1
 
         keyName = "DefTimeout"
         lpBuffer = g_intfunGetSetting(keyName)
-        If lpBuffer > 0 Then
+        If lpBuffer >= 0 Then
             g_lDefTimeout = lpBuffer
         Else
             g_lDefTimeout = 180
@@ -148,8 +148,8 @@ Subend:
         ElseIf KeyAscii = 8 Then
             '退格键
         ElseIf Chr(KeyAscii) >= "0" And Chr(KeyAscii) <= "9" Then
-
-
+            ' A digit is rejected once the text already holds lMaxLen characters.
+            If Len(sText) >= lMaxLen Then KeyAscii = 0
         Else
             KeyAscii = 0
             Exit Sub

@@ -60,9 +60,12 @@ int g_intfunSaveSetting(const char *keyName, const char *keyValue)
     return write_text(keyName, keyValue);
 }
 
+/* A key that was never saved answers -1, so that a saved 0 reads back as 0. */
 int g_intfunGetSetting(const char *keyName)
 {
-    return read_number(keyName);
+    char path[4096];
+    path_of(path, sizeof path, keyName);
+    return access(path, F_OK) == 0 ? read_number(keyName) : -1;
 }
 
 int g_subWaitMilSec(int dwMilSec)

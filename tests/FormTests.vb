@@ -93,6 +93,7 @@ Public Class FormTests
         Assert.Equal({10, 500, 60}, {g_lMemSize, g_lMaxRdfNum, g_lDefTimeout})
         Assert.Equal(SERVICE_RUNNING, g_intfunGetServiceStatus())
         Assert.Equal("auto", File.ReadAllText(Path.Combine(State, "starttype")))
+        Assert.Equal(g_InstallDir, GetInstallDir())
     End Sub
 
     <Fact>
@@ -112,7 +113,7 @@ Public Class FormTests
         form.btnOk.PerformClick()
         Assert.Equal(2, texts.Count)
 
-        Assert.Equal(0, g_intfunGetSetting("MemSize"))
+        Assert.Equal(-1, g_intfunGetSetting("MemSize"))
         Assert.Equal(SERVICE_STOPPED, g_intfunGetServiceStatus())
     End Sub
 
