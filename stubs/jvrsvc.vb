@@ -12,7 +12,7 @@ Module jvrsvc
             Case "-install", "-installds"
                 File.WriteAllText(Path.Combine(dir, "status"), CStr(SERVICE_STOPPED))
                 File.WriteAllText(Path.Combine(dir, "starttype"), If(args(0) = "-install", "auto", "demand"))
-                SaveSetting("JiveReport101", "InstallDir", "SVCMNGINSDIR", AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar))
+                SaveSetting("JiveReport101", "InstallDir", "SVCMNGINSDIR", Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location.Replace("\", "/")))
             Case "-remove"
                 File.Delete(Path.Combine(dir, "status"))
         End Select
