@@ -14,15 +14,15 @@ static void path_of(char *buf, size_t size, const char *name)
     snprintf(buf, size, "%s/.jvrsvc/%s", getenv("HOME"), name);
 }
 
-/* The whole number stored in the file, 0 when there is none. */
-static int read_number(const char *name)
+/* The whole number stored in the file, missing when there is no such file. */
+static int read_number(const char *name, int missing)
 {
     char path[4096];
     int value = 0;
     FILE *f;
     path_of(path, sizeof path, name);
     f = fopen(path, "r");
-    if (f == NULL) return 0;
+    if (f == NULL) return missing;
     if (fscanf(f, "%d", &value) != 1) value = 0;
     fclose(f);
     return value;
@@ -43,7 +43,7 @@ static int write_text(const char *name, const char *text)
 
 int g_intfunGetServiceStatus(void)
 {
-    return read_number("status");
+    return read_number("status", 0);
 }
 
 /* Installed: the service runs and 0 is answered; not installed: non-zero, nothing changes. */
@@ -63,9 +63,7 @@ int g_intfunSaveSetting(const char *keyName, const char *keyValue)
 /* A key that was never saved answers -1, so that a saved 0 reads back as 0. */
 int g_intfunGetSetting(const char *keyName)
 {
-    char path[4096];
-    path_of(path, sizeof path, keyName);
-    return access(path, F_OK) == 0 ? read_number(keyName) : -1;
+    return read_number(keyName, -1);
 }
 
 int g_subWaitMilSec(int dwMilSec)
