@@ -113,15 +113,13 @@ Module Module1
         keyValue = CStr(g_lMemSize)
         lReturn = g_intfunSaveSetting(keyName, keyValue)
 
-        ' keyValue holds the key name here and keyName holds the value, so the call still passes
-        ' the key first and the value second.
-        keyValue = "MaxRdfNum"
-        keyName = CStr(g_lMaxRdfNum)
-        lReturn = g_intfunSaveSetting(keyValue, keyName)
+        keyName = "MaxRdfNum"
+        keyValue = CStr(g_lMaxRdfNum)
+        lReturn = g_intfunSaveSetting(keyName, keyValue)
 
-        keyValue = "DefTimeout"
-        keyName = CStr(g_lDefTimeout)
-        lReturn = g_intfunSaveSetting(keyValue, keyName)
+        keyName = "DefTimeout"
+        keyValue = CStr(g_lDefTimeout)
+        lReturn = g_intfunSaveSetting(keyName, keyValue)
 
     End Sub
 
