@@ -154,19 +154,19 @@ Err_Form_Load:
             v_AllKinds = ""
         Else
             Select Case g_intfunGetServiceStatus()
-                Case 1
+                Case SERVICE_STOPPED
                     v_AllKinds = "停止"
-                Case 2
+                Case SERVICE_START_PENDING
                     v_AllKinds = "開始中"
-                Case 3
+                Case SERVICE_STOP_PENDING
                     v_AllKinds = "停止中"
-                Case 4
+                Case SERVICE_RUNNING
                     v_AllKinds = "実行"
-                Case 5
+                Case SERVICE_CONTINUE_PENDING
                     v_AllKinds = "再開中"
-                Case 6
+                Case SERVICE_PAUSE_PENDING
                     v_AllKinds = "一時停止中"
-                Case 7
+                Case SERVICE_PAUSED
                     v_AllKinds = "一時停止"
                 Case Else
                     v_AllKinds = "不明"
@@ -260,7 +260,7 @@ Err_m_subShowStatus:
         ''サービスの停止状態を待つ
         For i = 1 To 30
             iStatus = g_intfunGetServiceStatus()
-            If iStatus < 1 Or iStatus > 7 Then
+            If iStatus < SERVICE_STOPPED Or iStatus > SERVICE_PAUSED Then
                 Exit For
             Else
                 Call g_subWaitMilSec(1000)
@@ -282,7 +282,7 @@ Err_m_subShowStatus:
         ' carries on anyway after that.
         For i = 1 To 30
             iStatus = g_intfunGetServiceStatus()
-            If iStatus >= 1 And iStatus <= 7 Then
+            If iStatus >= SERVICE_STOPPED And iStatus <= SERVICE_PAUSED Then
                 Exit For
             Else
                 Call g_subWaitMilSec(1000)
